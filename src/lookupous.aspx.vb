@@ -1,0 +1,107 @@
+Imports System.DirectoryServices
+Imports System.Web.UI.WebControls
+Imports Telerik.Web.UI
+Imports System.Web.UI
+Imports System.Web
+
+Partial Public Class passwords_discovery_lookupous
+    Inherits System.Web.UI.Page
+
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+
+        If Not Page.IsPostBack Then
+
+            Passwordstate.Common.QuerySessionStatus(Page.Request.Url.AbsolutePath)
+            litHead.Text = Environment.NewLine & Passwordstate.Common.ReturnCSSStyling()
+            ' Set cursor focus on the search text box for better UX...
+            ADOU.Focus()
+        End If
+
+    End Sub
+
+    Protected Sub SearchButton_Click(sender As Object, e As EventArgs) Handles SearchButton.Click
+        ' Clearing first keeps results from earlier searches from accumulating in the list.
+        OUsListBox.Items.Clear()
+        QueryOUs(ADOU.Text)
+    End Sub
+
+    Protected Sub SearchButton2_Click(sender As Object, e As EventArgs) Handles SearchButton2.Click
+        OUsListBox.Items.Clear()
+        QueryOUs(ADOU.Text)
+    End Sub
+
+    Sub QueryOUs(searchPhrase As String)
+
+        Try
+            ' An empty phrase runs no search and only resets the status text.
+            If searchPhrase <> "" Then
+
+                Dim password As String = ""
+                Dim accountName As String = ""
+                Dim parentADDomain As String = ""
+                Dim count As Integer = 0
+
+                Dim creds As New System.Data.DataTable
+                creds = Passwordstate.ActiveDirectory.QueryDomainFQDNAndPrivilegedAccountDetailsByADDomainID(Request.QueryString("ADDomainID"))
+
+                ' Only the last row's values survive, so the query is expected to return one row
+                ' for the domain.
+                For Each row As DataRow In creds.Rows
+                    parentADDomain = row("FQDN").ToString
+                    accountName = row("UserName").ToString
+                    password = row("Password").ToString
+                Next
+
+                creds = Nothing
+
+                Dim adsPath As String = "LDAP://" & parentADDomain
+
+                Dim rootDSE As DirectoryEntry = New DirectoryEntry(adsPath, accountName, password, AuthenticationTypes.Secure)
+                Dim searcher As DirectorySearcher = New DirectorySearcher(rootDSE)
+                Dim safePhrase As String = EscapeLdapFilterValue(searchPhrase)
+                ' Either an organizational unit or a container whose name contains the phrase
+                ' anywhere.
+                searcher.Filter = "(|((&(objectClass=organizationalUnit)(name=*" & safePhrase & "*)))((&(objectCategory=container)(name=*" & safePhrase & "*))))"
+                searcher.SizeLimit = Integer.MaxValue
+                ' A nonzero page size makes the search paged, so results past a single server
+                ' response are still returned.
+                searcher.PageSize = Integer.MaxValue
+
+                For Each result As SearchResult In searcher.FindAll()
+                    Dim objservers As String = result.GetDirectoryEntry().Path
+                    ' Strips the bind prefix so each item shows the path relative to the domain,
+                    ' such as "OU=Sales,DC=x" instead of the full LDAP URL.
+                    objservers = objservers.Replace(adsPath & "/", "")
+
+                    Dim li As New RadListBoxItem(objservers, objservers)
+                    li.ImageUrl = "~/images/black-active-directory-16.png"
+                    OUsListBox.Items.Add(li)
+                    count = count + 1
+                Next
+                searcher.Dispose()
+                rootDSE.Dispose()
+
+                If count = 1 Then
+                    StatusLabel.Text = "Status: " & count.ToString & " OU found."
+                Else
+                    StatusLabel.Text = "Status: " & count.ToString & " OUs found."
+                End If
+            Else
+                StatusLabel.Text = "Status: "
+            End If
+
+        Catch ex As Exception
+            HttpContext.Current.Session("ErrorCode") = ex.Message.ToString
+            HttpContext.Current.Session("stacktrace") = ex.StackTrace.ToString
+            Passwordstate.Common.AddDebugInfoData("General Error", "Error Code = " & ex.Message.ToString & ", StackTrace = " & ex.StackTrace.ToString, "Error")
+        End Try
+
+    End Sub
+
+    Private Shared Function EscapeLdapFilterValue(value As String) As String
+        ' Backslash is replaced first so the backslashes added by the later replacements are not
+        ' escaped again; for example "a(b" becomes "a\28b".
+        Return value.Replace("\", "\5c").Replace("(", "\28").Replace(")", "\29").Replace(ChrW(0), "\00")
+    End Function
+
+End Class
