@@ -61,7 +61,7 @@ Partial Public Class passwords_discovery_lookupous
                 Dim safePhrase As String = EscapeLdapFilterValue(searchPhrase)
                 ' Either an organizational unit or a container whose name contains the phrase
                 ' anywhere.
-                searcher.Filter = "(|((&(objectClass=organizationalUnit)(name=*" & safePhrase & "*)))((&(objectCategory=container)(name=*" & safePhrase & "*))))"
+                searcher.Filter = "(|(&(objectClass=organizationalUnit)(name=*" & safePhrase & "*))(&(objectCategory=container)(name=*" & safePhrase & "*)))"
                 searcher.SizeLimit = Integer.MaxValue
                 ' A nonzero page size makes the search paged, so results past a single server
                 ' response are still returned.
@@ -71,7 +71,7 @@ Partial Public Class passwords_discovery_lookupous
                     Dim objservers As String = result.GetDirectoryEntry().Path
                     ' Strips the bind prefix so each item shows the path relative to the domain,
                     ' such as "OU=Sales,DC=x" instead of the full LDAP URL.
-                    objservers = objservers.Replace(adsPath & "/", "")
+                    objservers = Replace(objservers, adsPath & "/", "", Compare:=CompareMethod.Text)
 
                     Dim li As New RadListBoxItem(objservers, objservers)
                     li.ImageUrl = "~/images/black-active-directory-16.png"

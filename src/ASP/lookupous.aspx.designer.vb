@@ -6,55 +6,11 @@ Imports System.Web.UI
 Namespace ASP
     Public Class passwords_discovery_lookupous_aspx
         Inherits Global.passwords_discovery_lookupous
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
         Private Shared __fileDependencies As Object
-
-        '''<summary>
-        '''litHead control.
-        '''</summary>
-        Protected WithEvents litHead As WebControls.Literal
-
-        '''<summary>
-        '''form1 control.
-        '''</summary>
-        Protected WithEvents form1 As HtmlControls.HtmlForm
-
-        '''<summary>
-        '''Image1 control.
-        '''</summary>
-        Protected WithEvents Image1 As WebControls.Image
-
-        '''<summary>
-        '''ADOU control.
-        '''</summary>
-        Protected WithEvents ADOU As WebControls.TextBox
-
-        '''<summary>
-        '''SearchButton control.
-        '''</summary>
-        Protected WithEvents SearchButton As WebControls.LinkButton
-
-        '''<summary>
-        '''StatusLabel control.
-        '''</summary>
-        Protected WithEvents StatusLabel As WebControls.Label
-
-        '''<summary>
-        '''SelectButton control.
-        '''</summary>
-        Protected WithEvents SelectButton As WebControls.LinkButton
-
-        '''<summary>
-        '''CloseButton control.
-        '''</summary>
-        Protected WithEvents CloseButton As WebControls.LinkButton
-
-        '''<summary>
-        '''SearchButton2 control.
-        '''</summary>
-        Protected WithEvents SearchButton2 As WebControls.LinkButton
 
         <System.Diagnostics.DebuggerNonUserCode()>
         Public Sub New()
