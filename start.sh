@@ -35,9 +35,12 @@ http {
     server {
         listen 127.0.0.1:$PORT;
         root $root/src;
+        # Only the pages and the images are served: the rest of src/ holds code and the database.
+        location / { return 404; }
+        location /images/ {}
         # The page that opens the popup belongs to the wider program: a stand-in.
         location = /opener.html { alias $root/stubs/opener.html; }
-        location / {
+        location ~ \\.(aspx|axd)\$ {
             fastcgi_pass 127.0.0.1:$FCGI_PORT;
             include /etc/nginx/fastcgi_params;
             fastcgi_param PATH_INFO "";

@@ -23,7 +23,7 @@ Namespace Passwordstate
                 ".pagePrompt { margin: 0 0 6px 0; } " &
                 ".popupFooter { border-top: 1px solid #ddd; padding: 10px 15px; text-align: right; } " &
                 ".stLink2 { color: #0066cc; text-decoration: none; margin-left: 15px; cursor: pointer; } " &
-                ".rlbItem { padding: 2px 4px; cursor: pointer; } " &
+                ".RadListBox { border: 1px solid #ccc; } .rlbItem { padding: 2px 4px; cursor: pointer; } " &
                 "</style>"
         End Function
 
