@@ -120,6 +120,8 @@ Namespace Telerik.Web.UI
         End Sub
 
         Protected Overrides Sub Render(writer As HtmlTextWriter)
+            ' A selection that a new list no longer holds is dropped.
+            If Not Items.Exists(Function(item) item.Value = SelectedValue) Then SelectedValue = Nothing
             Dim shown As List(Of RadListBoxItem) = Items.ToList()
             If Sort = RadListBoxSort.Ascending Then shown = shown.OrderBy(Function(item) item.Text, StringComparer.OrdinalIgnoreCase).ToList()
             Dim click As String = "document.getElementById('" & ClientID & "').value = this.getAttribute('data-value');"
