@@ -15,6 +15,7 @@ Public Class BrowserTests
         options.AddArguments("--headless", "--no-sandbox", "--disable-gpu", "--disable-background-networking", "--disable-component-update", "--disable-sync", "--no-first-run")
         driver = New ChromeDriver(ChromeDriverService.CreateDefaultService("/usr/bin", "chromedriver"), options)
         wait = New WebDriverWait(driver, TimeSpan.FromSeconds(30))
+        wait.IgnoreExceptionTypes(GetType(StaleElementReferenceException))
         driver.Navigate().GoToUrl(PageTests.AppUrl & "/logon.aspx?UserName=tester&ReturnUrl=/opener.html")
         opener = driver.CurrentWindowHandle
         driver.FindElement(By.Id("Browse")).Click()
