@@ -67,19 +67,27 @@ Partial Public Class passwords_discovery_lookupous
                 ' response are still returned.
                 searcher.PageSize = Integer.MaxValue
 
-                For Each result As SearchResult In searcher.FindAll()
-                    Dim objservers As String = result.GetDirectoryEntry().Path
-                    ' Strips the bind prefix so each item shows the path relative to the domain,
-                    ' such as "OU=Sales,DC=x" instead of the full LDAP URL.
-                    objservers = Replace(objservers, adsPath & "/", "", Compare:=CompareMethod.Text)
+                Try
+                    Using results As SearchResultCollection = searcher.FindAll()
+                        For Each result As SearchResult In results
+                            Dim objservers As String
+                            Using entry As DirectoryEntry = result.GetDirectoryEntry()
+                                objservers = entry.Path
+                            End Using
+                            ' Strips the bind prefix so each item shows the path relative to the domain,
+                            ' such as "OU=Sales,DC=x" instead of the full LDAP URL.
+                            objservers = Replace(objservers, adsPath & "/", "", Compare:=CompareMethod.Text)
 
-                    Dim li As New RadListBoxItem(objservers, objservers)
-                    li.ImageUrl = "~/images/black-active-directory-16.png"
-                    OUsListBox.Items.Add(li)
-                    count = count + 1
-                Next
-                searcher.Dispose()
-                rootDSE.Dispose()
+                            Dim li As New RadListBoxItem(objservers, objservers)
+                            li.ImageUrl = "~/images/black-active-directory-16.png"
+                            OUsListBox.Items.Add(li)
+                            count = count + 1
+                        Next
+                    End Using
+                Finally
+                    searcher.Dispose()
+                    rootDSE.Dispose()
+                End Try
 
                 If count = 1 Then
                     StatusLabel.Text = "Status: " & count.ToString & " OU found."
@@ -91,6 +99,7 @@ Partial Public Class passwords_discovery_lookupous
             End If
 
         Catch ex As Exception
+            StatusLabel.Text = "Status: " & ex.Message.ToString
             HttpContext.Current.Session("ErrorCode") = ex.Message.ToString
             HttpContext.Current.Session("stacktrace") = ex.StackTrace.ToString
             Passwordstate.Common.AddDebugInfoData("General Error", "Error Code = " & ex.Message.ToString & ", StackTrace = " & ex.StackTrace.ToString, "Error")
@@ -100,8 +109,8 @@ Partial Public Class passwords_discovery_lookupous
 
     Private Shared Function EscapeLdapFilterValue(value As String) As String
         ' Backslash is replaced first so the backslashes added by the later replacements are not
-        ' escaped again; for example "a(b" becomes "a\28b".
-        Return value.Replace("\", "\5c").Replace("(", "\28").Replace(")", "\29").Replace(ChrW(0), "\00")
+        ' escaped again; for example "a(b" becomes "a\28b" and "a*b" becomes "a\2ab".
+        Return value.Replace("\", "\5c").Replace("*", "\2a").Replace("(", "\28").Replace(")", "\29").Replace(ChrW(0), "\00")
     End Function
 
 End Class
