@@ -56,8 +56,8 @@ Partial Public Class passwords_discovery_lookupous
 
                 Dim adsPath As String = "LDAP://" & parentADDomain
 
-                Dim rootDSE As DirectoryEntry = New DirectoryEntry(adsPath, accountName, password, AuthenticationTypes.Secure)
-                Dim searcher As DirectorySearcher = New DirectorySearcher(rootDSE)
+                Dim domainRoot As DirectoryEntry = New DirectoryEntry(adsPath, accountName, password, AuthenticationTypes.Secure)
+                Dim searcher As DirectorySearcher = New DirectorySearcher(domainRoot)
                 Dim safePhrase As String = EscapeLdapFilterValue(searchPhrase)
                 ' Either an organizational unit or a container whose name contains the phrase
                 ' anywhere.
@@ -70,15 +70,15 @@ Partial Public Class passwords_discovery_lookupous
                 Try
                     Using results As SearchResultCollection = searcher.FindAll()
                         For Each result As SearchResult In results
-                            Dim objservers As String
+                            Dim ouPath As String
                             Using entry As DirectoryEntry = result.GetDirectoryEntry()
-                                objservers = entry.Path
+                                ouPath = entry.Path
                             End Using
                             ' Strips the bind prefix so each item shows the path relative to the domain,
                             ' such as "OU=Sales,DC=x" instead of the full LDAP URL.
-                            objservers = Replace(objservers, adsPath & "/", "", Compare:=CompareMethod.Text)
+                            ouPath = Replace(ouPath, adsPath & "/", "", Compare:=CompareMethod.Text)
 
-                            Dim li As New RadListBoxItem(objservers, objservers)
+                            Dim li As New RadListBoxItem(ouPath, ouPath)
                             li.ImageUrl = "~/images/black-active-directory-16.png"
                             OUsListBox.Items.Add(li)
                             count = count + 1
@@ -86,7 +86,7 @@ Partial Public Class passwords_discovery_lookupous
                     End Using
                 Finally
                     searcher.Dispose()
-                    rootDSE.Dispose()
+                    domainRoot.Dispose()
                 End Try
 
                 If count = 1 Then
