@@ -41,8 +41,7 @@ Partial Public Class passwords_discovery_lookupous
                 Dim parentADDomain As String = ""
                 Dim count As Integer = 0
 
-                Dim creds As New System.Data.DataTable
-                creds = Passwordstate.ActiveDirectory.QueryDomainFQDNAndPrivilegedAccountDetailsByADDomainID(Request.QueryString("ADDomainID"))
+                Dim creds As DataTable = Passwordstate.ActiveDirectory.QueryDomainFQDNAndPrivilegedAccountDetailsByADDomainID(Request.QueryString("ADDomainID"))
 
                 ' Only the last row's values survive, so the query is expected to return one row
                 ' for the domain.
@@ -51,8 +50,6 @@ Partial Public Class passwords_discovery_lookupous
                     accountName = row("UserName").ToString
                     password = row("Password").ToString
                 Next
-
-                creds = Nothing
 
                 Dim adsPath As String = "LDAP://" & parentADDomain
 
@@ -99,10 +96,10 @@ Partial Public Class passwords_discovery_lookupous
             End If
 
         Catch ex As Exception
-            StatusLabel.Text = "Status: " & ex.Message.ToString
-            HttpContext.Current.Session("ErrorCode") = ex.Message.ToString
-            HttpContext.Current.Session("stacktrace") = ex.StackTrace.ToString
-            Passwordstate.Common.AddDebugInfoData("General Error", "Error Code = " & ex.Message.ToString & ", StackTrace = " & ex.StackTrace.ToString, "Error")
+            StatusLabel.Text = "Status: " & ex.Message
+            HttpContext.Current.Session("ErrorCode") = ex.Message
+            HttpContext.Current.Session("stacktrace") = ex.StackTrace
+            Passwordstate.Common.AddDebugInfoData("General Error", "Error Code = " & ex.Message & ", StackTrace = " & ex.StackTrace, "Error")
         End Try
 
     End Sub
